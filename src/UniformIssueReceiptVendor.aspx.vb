@@ -168,7 +168,7 @@ Public Class Laundry_UniformIssueReceiptVendor
         If addScriptTag Then
             Script = "$(document).ready(function() {   " & Script & "});"
         End If
-        ScriptManager.RegisterClientScriptBlock(Me, Me.GetType(), DateTime.Now.ToString("yyyyMMddHHmmss") & Rnd(1500), Script, True)
+        ScriptManager.RegisterStartupScript(Me, Me.GetType(), DateTime.Now.ToString("yyyyMMddHHmmss") & Rnd(1500), Script, True)
     End Sub
     Protected Sub rptItemSelection_ItemCommand(ByVal source As Object, ByVal e As System.Web.UI.WebControls.RepeaterCommandEventArgs) Handles rptItemSelection.ItemCommand
         Dim dt As DataTable 'table for rpt datasource

@@ -6,6 +6,7 @@ Imports System.Web.UI.WebControls
 Namespace ASP
     Public Class laundry_uniformissuereceiptvendor_aspx
         Inherits Global.Laundry_UniformIssueReceiptVendor
+        Implements System.Web.SessionState.IRequiresSessionState
 
         ''' <summary>
         ''' These shared fields are filled by the first constructor call in the application domain
