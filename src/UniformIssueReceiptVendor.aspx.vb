@@ -68,6 +68,8 @@ Public Class Laundry_UniformIssueReceiptVendor
                     btnPrint.Visible = True
                     tdDoc.Visible = True
                     txtVendor.Style.Add("width", "100%")
+                ElseIf Not IsNothing(Request("Search")) Then 'search saved documents
+                    SearchVisible()
                 Else 'New Adition
                     DataEntryVisible()
                     initializeDatas()

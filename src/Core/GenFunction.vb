@@ -40,7 +40,8 @@ Namespace Cylaza.Sysatro.CAS.Core
             If addScriptTag Then
                 script = "$(document).ready(function() {   " & script & "});"
             End If
-            ScriptManager.RegisterStartupScript(page, page.GetType(), DateTime.Now.ToString("yyyyMMddHHmmss") & Rnd(1500), script, True)
+            ' Mono writes the registered scripts one after another: each ends its own line.
+            ScriptManager.RegisterStartupScript(page, page.GetType(), DateTime.Now.ToString("yyyyMMddHHmmss") & Rnd(1500), script & vbCrLf, True)
         End Sub
 
     End Class

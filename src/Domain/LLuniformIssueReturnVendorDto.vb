@@ -17,8 +17,8 @@ Namespace Cylaza.Sysatro.CAS.Domain
         Public Property SerialNo As Integer
         Public Property ListingNo As Integer
         Public Property Item As String
-        Public Property IssuedQty As Decimal
-        Public Property ReturnedQty As Decimal
+        Public Property IssuedQty As Integer
+        Public Property ReturnedQty As Integer
         Public Property Vendor As String
         Public Property MhCode As String
         Public Property ForWash As String
