@@ -13,16 +13,19 @@ Namespace Cylaza.Sysatro.CAS.Core
             Return con
         End Function
 
-        ''' <summary>Runs a query whose values are given in pairs of name and value.</summary>
+        ''' <summary>A command whose values are given in pairs of name and value; Nothing is sent as NULL.</summary>
+        Private Shared Function NewCommand(ByVal sql As String, ByVal con As NpgsqlConnection, ByVal tran As NpgsqlTransaction, ByVal nameValues As Object()) As NpgsqlCommand
+            Dim cmd As New NpgsqlCommand(sql, con, tran)
+            For i As Integer = 0 To nameValues.Length - 1 Step 2
+                cmd.Parameters.AddWithValue(CStr(nameValues(i)), If(nameValues(i + 1), DBNull.Value))
+            Next
+            Return cmd
+        End Function
+
         Private Shared Function GetTable(ByVal sql As String, ParamArray nameValues As Object()) As DataTable
-            Using con = Connect(), cmd As New NpgsqlCommand(sql, con)
-                For i As Integer = 0 To nameValues.Length - 1 Step 2
-                    cmd.Parameters.AddWithValue(CStr(nameValues(i)), If(nameValues(i + 1), DBNull.Value))
-                Next
+            Using con = Connect(), cmd = NewCommand(sql, con, Nothing, nameValues), reader = cmd.ExecuteReader()
                 Dim tbl As New DataTable
-                Using reader = cmd.ExecuteReader()
-                    tbl.Load(reader)
-                End Using
+                tbl.Load(reader)
                 Return tbl
             End Using
         End Function
@@ -37,39 +40,22 @@ Namespace Cylaza.Sysatro.CAS.Core
         Public Function SaveLLuniformIssueReturnVendor(ByVal header As LLuniformIssueReturnVendorDtoHDR) As Boolean
             Try
                 Using con = Connect(), tran = con.BeginTransaction()
-                    Using cmd As New NpgsqlCommand("DELETE FROM ll_uniform_irv_hdr WHERE uirvn_serial = @serial;" &
+                    Using cmd = NewCommand("DELETE FROM ll_uniform_irv_hdr WHERE uirvn_serial = @serial;" &
                         "INSERT INTO ll_uniform_irv_hdr (uirvn_serial, uirvn_reference_no, uirvd_refdate, uirvc_vendor_code, uirvc_remarks, uirvc_user, uirvc_mh_code, uirvd_entry_time) " &
                         "VALUES (@serial, @refno, @refdate, @vendor, @remarks, @user, @mhcode, now());" &
                         "INSERT INTO ll_doc_number (doc_type, last_no) VALUES (5, @serial) " &
-                        "ON CONFLICT (doc_type) DO UPDATE SET last_no = GREATEST(ll_doc_number.last_no, EXCLUDED.last_no)", con, tran)
-                        cmd.Parameters.AddWithValue("serial", header.SerialNo)
-                        cmd.Parameters.AddWithValue("refno", header.ReferenceNo)
-                        cmd.Parameters.AddWithValue("refdate", header.ReferenceDate.Date)
-                        cmd.Parameters.AddWithValue("vendor", header.Vendor)
-                        cmd.Parameters.AddWithValue("remarks", header.Remarks)
-                        cmd.Parameters.AddWithValue("user", If(header.User, DBNull.Value))
-                        cmd.Parameters.AddWithValue("mhcode", If(header.MhCode, DBNull.Value))
+                        "ON CONFLICT (doc_type) DO UPDATE SET last_no = GREATEST(ll_doc_number.last_no, EXCLUDED.last_no)", con, tran,
+                        {"serial", header.SerialNo, "refno", header.ReferenceNo, "refdate", header.ReferenceDate.Date, "vendor", header.Vendor,
+                         "remarks", header.Remarks, "user", header.User, "mhcode", header.MhCode})
                         cmd.ExecuteNonQuery()
                     End Using
                     For Each line In header.ItemList
-                        Using cmd As New NpgsqlCommand("INSERT INTO ll_uniform_irv_dtl (uirvn_serial, uirvn_listing_no, uirvc_item_code, uirvn_issued_qty, uirvn_returned_qty, uirvc_vendor_code, uirvc_mh_code, " &
+                        Using cmd = NewCommand("INSERT INTO ll_uniform_irv_dtl (uirvn_serial, uirvn_listing_no, uirvc_item_code, uirvn_issued_qty, uirvn_returned_qty, uirvc_vendor_code, uirvc_mh_code, " &
                             "uirvc_for_wash, uirvn_wash_rate, uirvc_for_iron, uirvn_iron_rate, uirvn_wash_amount, uirvn_iron_amount, uirvn_total_amount, uirvc_trans_type) " &
-                            "VALUES (@serial, @listing, @item, @issued, @returned, @vendor, @mhcode, @forwash, @washrate, @foriron, @ironrate, @washamount, @ironamount, @total, @type)", con, tran)
-                            cmd.Parameters.AddWithValue("serial", line.SerialNo)
-                            cmd.Parameters.AddWithValue("listing", line.ListingNo)
-                            cmd.Parameters.AddWithValue("item", line.Item)
-                            cmd.Parameters.AddWithValue("issued", line.IssuedQty)
-                            cmd.Parameters.AddWithValue("returned", line.ReturnedQty)
-                            cmd.Parameters.AddWithValue("vendor", line.Vendor)
-                            cmd.Parameters.AddWithValue("mhcode", If(line.MhCode, DBNull.Value))
-                            cmd.Parameters.AddWithValue("forwash", line.ForWash)
-                            cmd.Parameters.AddWithValue("washrate", line.WashRate)
-                            cmd.Parameters.AddWithValue("foriron", line.ForIron)
-                            cmd.Parameters.AddWithValue("ironrate", line.IronRate)
-                            cmd.Parameters.AddWithValue("washamount", line.WashAmount)
-                            cmd.Parameters.AddWithValue("ironamount", line.IronAmount)
-                            cmd.Parameters.AddWithValue("total", line.TotalAmount)
-                            cmd.Parameters.AddWithValue("type", line.TransType)
+                            "VALUES (@serial, @listing, @item, @issued, @returned, @vendor, @mhcode, @forwash, @washrate, @foriron, @ironrate, @washamount, @ironamount, @total, @type)", con, tran,
+                            {"serial", line.SerialNo, "listing", line.ListingNo, "item", line.Item, "issued", line.IssuedQty, "returned", line.ReturnedQty,
+                             "vendor", line.Vendor, "mhcode", line.MhCode, "forwash", line.ForWash, "washrate", line.WashRate, "foriron", line.ForIron,
+                             "ironrate", line.IronRate, "washamount", line.WashAmount, "ironamount", line.IronAmount, "total", line.TotalAmount, "type", line.TransType})
                             cmd.ExecuteNonQuery()
                         End Using
                     Next
@@ -140,11 +126,9 @@ Namespace Cylaza.Sysatro.CAS.Core
 
         ''' <summary>Marks a saved document cancelled; False when there is no such document or it is cancelled already.</summary>
         Public Function CancelLaundryRequest(ByVal docNo As Integer, ByVal userCode As String, ByVal reason As String) As Boolean
-            Using con = Connect(), cmd As New NpgsqlCommand("UPDATE ll_uniform_irv_hdr SET uirvc_cancelled = 'Y', uirvc_cancel_user = @user, uirvc_cancel_reason = @reason, " &
-                                                           "uirvd_cancel_time = now() WHERE uirvn_serial = @serial AND uirvc_cancelled = 'N'", con)
-                cmd.Parameters.AddWithValue("user", If(userCode, DBNull.Value))
-                cmd.Parameters.AddWithValue("reason", If(reason, DBNull.Value))
-                cmd.Parameters.AddWithValue("serial", docNo)
+            Using con = Connect(), cmd = NewCommand("UPDATE ll_uniform_irv_hdr SET uirvc_cancelled = 'Y', uirvc_cancel_user = @user, uirvc_cancel_reason = @reason, " &
+                                                     "uirvd_cancel_time = now() WHERE uirvn_serial = @serial AND uirvc_cancelled = 'N'", con, Nothing,
+                                                     {"user", userCode, "reason", reason, "serial", docNo})
                 Return cmd.ExecuteNonQuery() = 1
             End Using
         End Function
