@@ -435,9 +435,9 @@ Public Class Laundry_UniformIssueReceiptVendor
             objDtoIssue.SerialNo = Val(txtDocNo.Value)
             objDtoIssue.ReferenceNo = Val(txtDocNo.Value)
             objDtoIssue.ReferenceDate = refDate
-            objDtoIssue.Remarks = txtRemarks.Value.Trim.Replace("'", "''")
+            objDtoIssue.Remarks = txtRemarks.Value.Trim
             objDtoIssue.User = Session("UserCode")
-            objDtoIssue.Vendor = txtVendorHideList.Value.Replace("'", "''")
+            objDtoIssue.Vendor = txtVendorHideList.Value
             objDtoIssue.MhCode = Session("HoCode")
 
             With rptItemSelection

@@ -15,7 +15,7 @@ Public Class SaveTests
         Assert.Contains("Reference Date cannot be blank", TakeMessage())
 
         FillHeader("05/12/2026", "Sparkle")
-        Driver.FindElement(By.Id("txtRemarks")).SendKeys("Weekly batch")
+        Driver.FindElement(By.Id("txtRemarks")).SendKeys("Bob's weekly batch")
         Choose(Entry("txtITEMS"), "Trou")
         Entry("txtIssuedQTY").SendKeys("2")
         Entry("chkWash").Click()
@@ -23,7 +23,7 @@ Public Class SaveTests
         Assert.Equal("Data saved successfully", TakeMessage())
 
         Dim header = Site.Query("SELECT to_char(uirvd_refdate, 'DD/MM/YYYY'), uirvc_vendor_code, uirvc_remarks, uirvc_user, uirvc_mh_code FROM ll_uniform_irv_hdr WHERE uirvn_serial = @p0", docNo)
-        Assert.Equal({"05/12/2026", "V002", "Weekly batch", "TESTER", "HO01"}, header.Rows(0).ItemArray)
+        Assert.Equal({"05/12/2026", "V002", "Bob's weekly batch", "TESTER", "HO01"}, header.Rows(0).ItemArray)
         Dim saved = Site.Query("SELECT uirvn_listing_no, uirvc_item_code, uirvn_issued_qty, uirvc_for_wash, uirvc_for_iron, uirvn_wash_amount, uirvn_iron_amount, uirvn_total_amount, uirvc_trans_type " &
                                "FROM ll_uniform_irv_dtl WHERE uirvn_serial = @p0 ORDER BY 1", docNo)
         Assert.Equal(2, saved.Rows.Count)

@@ -153,11 +153,11 @@ Public MustInherit Class BrowserTest
         Return CInt(Site.Scalar("SELECT COALESCE((SELECT last_no FROM ll_doc_number WHERE doc_type = 5), 0) + 1"))
     End Function
 
-    ''' <summary>Stores a document as the page saves one: the items with their quantities and master rates, both boxes ticked.</summary>
+    ''' <summary>Stores a document as the page saves one, remark "it's Bob's lot": the items with their quantities and master rates, both boxes ticked.</summary>
     Protected Shared Function SeedDocument(vendorCode As String, transType As String, ParamArray itemQuantities As Object()) As Integer
         Dim docNo As Integer = CInt(Site.Scalar("INSERT INTO ll_doc_number VALUES (5, 1) ON CONFLICT (doc_type) DO UPDATE SET last_no = ll_doc_number.last_no + 1 RETURNING last_no"))
         Site.Query("INSERT INTO ll_uniform_irv_hdr (uirvn_serial, uirvn_reference_no, uirvd_refdate, uirvc_vendor_code, uirvc_remarks, uirvc_user, uirvc_mh_code, uirvd_entry_time) " &
-                   "VALUES (@p0, @p0, DATE '2026-11-20', @p1, 'Seeded', 'SEED', 'HO01', now())", docNo, vendorCode)
+                   "VALUES (@p0, @p0, DATE '2026-11-20', @p1, @p2, 'SEED', 'HO01', now())", docNo, vendorCode, "it's Bob's lot")
         For i As Integer = 0 To itemQuantities.Length - 1 Step 2
             Site.Query("INSERT INTO ll_uniform_irv_dtl SELECT @p0, @p1, item_code, @p2, @p3, @p4, 'HO01', 'Y', wash_rate, 'Y', iron_rate, @p5 * wash_rate, @p5 * iron_rate, @p5 * (wash_rate + iron_rate), @p6 " &
                        "FROM ll_item WHERE item_code = @p7", docNo, i \ 2 + 1, If(transType = "I", itemQuantities(i + 1), 0), If(transType = "R", itemQuantities(i + 1), 0),
