@@ -71,7 +71,7 @@ Public Class SavedDocumentTests
         Click(Driver.FindElement(By.Id("cmdSave")))
         Assert.Equal("Data saved successfully", TakeMessage())
         Assert.Equal(1L, Site.Scalar("SELECT count(*) FROM ll_uniform_irv_hdr WHERE uirvn_serial = @p0 AND uirvd_refdate = DATE '2026-11-20' AND uirvc_vendor_code = 'V001'", docNo))
-        Assert.Equal("it's Bob's lot", Site.Scalar("SELECT uirvc_remarks FROM ll_uniform_irv_hdr WHERE uirvn_serial = @p0", docNo))
+        Assert.Equal("it's Bob's lot", CStr(Site.Scalar("SELECT uirvc_remarks FROM ll_uniform_irv_hdr WHERE uirvn_serial = @p0", docNo)))
         Dim saved = Site.Query("SELECT uirvc_item_code, uirvn_issued_qty FROM ll_uniform_irv_dtl WHERE uirvn_serial = @p0 ORDER BY uirvn_listing_no", docNo)
         Assert.Equal({"IT02", "IT05"}, saved.Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))))
         Assert.Equal(6, saved.Rows(1)(1))
