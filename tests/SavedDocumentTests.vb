@@ -61,16 +61,18 @@ Public Class SavedDocumentTests
         Assert.Equal(3, Driver.FindElements(By.CssSelector("#ddlRemarks option")).Count)
     End Sub
 
-    ' Job 9: lines changed on an opened document replace the saved ones under the same number.
+    ' Job 9: lines changed on an opened document replace the saved ones under the same number; the entry time stays.
     <Fact>
     Public Sub UpdateReplacesTheSavedLines()
         Dim docNo As Integer = SeedDocument("V001", "I", "IT01", 1, "IT02", 2)
+        Site.Query("UPDATE ll_uniform_irv_hdr SET uirvd_entry_time = TIMESTAMP '2026-11-21 09:30' WHERE uirvn_serial = @p0", docNo)
         OpenFromCallingPage(docNo, "I")
         Click(Driver.FindElements(By.CssSelector("input[title='Delete Row']"))(0))
         AddItem("Cap", 6)
         Click(Driver.FindElement(By.Id("cmdSave")))
         Assert.Equal("Data saved successfully", TakeMessage())
-        Assert.Equal(1L, Site.Scalar("SELECT count(*) FROM ll_uniform_irv_hdr WHERE uirvn_serial = @p0 AND uirvd_refdate = DATE '2026-11-20' AND uirvc_vendor_code = 'V001'", docNo))
+        Assert.Equal(1L, Site.Scalar("SELECT count(*) FROM ll_uniform_irv_hdr WHERE uirvn_serial = @p0 AND uirvd_refdate = DATE '2026-11-20' AND uirvc_vendor_code = 'V001' " &
+                                  "AND uirvd_entry_time = TIMESTAMP '2026-11-21 09:30'", docNo))
         Assert.Equal("it's Bob's lot", CStr(Site.Scalar("SELECT uirvc_remarks FROM ll_uniform_irv_hdr WHERE uirvn_serial = @p0", docNo)))
         Dim saved = Site.Query("SELECT uirvc_item_code, uirvn_issued_qty FROM ll_uniform_irv_dtl WHERE uirvn_serial = @p0 ORDER BY uirvn_listing_no", docNo)
         Assert.Equal({"IT02", "IT05"}, saved.Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))))

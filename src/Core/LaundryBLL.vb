@@ -36,13 +36,14 @@ Namespace Cylaza.Sysatro.CAS.Core
             Return CInt(tbl.Rows(0)(0))
         End Function
 
-        ''' <summary>Saves header and lines in one transaction, replacing a document saved before under the same number.</summary>
+        ''' <summary>Saves header and lines in one transaction. A document saved before under the same number takes the new header values and lines; its entry time and cancellation stay.</summary>
         Public Function SaveLLuniformIssueReturnVendor(ByVal header As LLuniformIssueReturnVendorDtoHDR) As Boolean
             Try
                 Using con = Connect(), tran = con.BeginTransaction()
-                    Using cmd = NewCommand("DELETE FROM ll_uniform_irv_hdr WHERE uirvn_serial = @serial;" &
-                        "INSERT INTO ll_uniform_irv_hdr (uirvn_serial, uirvn_reference_no, uirvd_refdate, uirvc_vendor_code, uirvc_remarks, uirvc_user, uirvc_mh_code, uirvd_entry_time) " &
-                        "VALUES (@serial, @refno, @refdate, @vendor, @remarks, @user, @mhcode, now());" &
+                    Using cmd = NewCommand("INSERT INTO ll_uniform_irv_hdr (uirvn_serial, uirvn_reference_no, uirvd_refdate, uirvc_vendor_code, uirvc_remarks, uirvc_user, uirvc_mh_code, uirvd_entry_time) " &
+                        "VALUES (@serial, @refno, @refdate, @vendor, @remarks, @user, @mhcode, now()) ON CONFLICT (uirvn_serial) DO UPDATE SET uirvn_reference_no = @refno, " &
+                        "uirvd_refdate = @refdate, uirvc_vendor_code = @vendor, uirvc_remarks = @remarks, uirvc_user = @user, uirvc_mh_code = @mhcode;" &
+                        "DELETE FROM ll_uniform_irv_dtl WHERE uirvn_serial = @serial;" &
                         "INSERT INTO ll_doc_number (doc_type, last_no) VALUES (5, @serial) " &
                         "ON CONFLICT (doc_type) DO UPDATE SET last_no = GREATEST(ll_doc_number.last_no, EXCLUDED.last_no)", con, tran,
                         {"serial", header.SerialNo, "refno", header.ReferenceNo, "refdate", header.ReferenceDate.Date, "vendor", header.Vendor,
