@@ -6,7 +6,7 @@ Public Class ItemLineTests
         OpenSignedIn()
     End Sub
 
-    ' Job 2: lines are added with the item's rates and amounts; the entry row's checks hold.
+    ' Lines are added with the item's rates and amounts; the entry row's checks hold.
     <Fact>
     Public Sub AddChecksTheEntryRowThenAddsLines()
         Click(Entry("imgAdd"))
@@ -34,7 +34,7 @@ Public Class ItemLineTests
         Assert.Equal(2, Lines().Count)
     End Sub
 
-    ' Job 3: Edit puts a line into the entry row; Add puts it back changed, in its place.
+    ' Edit puts a line into the entry row; Add puts it back changed, in its place.
     <Fact>
     Public Sub EditChangesTheLineInPlace()
         AddItem("Shi", 3)
@@ -52,7 +52,7 @@ Public Class ItemLineTests
         Assert.Equal("Apron", shown(1)(1))
     End Sub
 
-    ' Job 4: Delete drops the line and numbers the others again.
+    ' Delete drops the line and numbers the others again.
     <Fact>
     Public Sub DeleteDropsTheLine()
         AddItem("Shi", 3)
@@ -63,7 +63,7 @@ Public Class ItemLineTests
         Assert.Equal({"1", "Apron"}, shown(0).Take(2))
     End Sub
 
-    ' Job 5: the entry row's clear button empties it.
+    ' The entry row's clear button empties it.
     <Fact>
     Public Sub ClearEmptiesTheEntryRow()
         Choose(Entry("txtITEMS"), "Coa")
@@ -77,7 +77,7 @@ Public Class ItemLineTests
         Assert.Equal("Item Name cannot be blank", TakeMessage())
     End Sub
 
-    ' Job 6: Return shows the returned quantity column, drops the lines entered, and checks the returned quantity.
+    ' Return shows the returned quantity column, drops the lines entered, and checks the returned quantity.
     <Fact>
     Public Sub SwitchingToReturnDropsLinesAndShowsReturnColumns()
         AddItem("Shi", 3)

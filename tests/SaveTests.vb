@@ -6,7 +6,7 @@ Public Class SaveTests
         OpenSignedIn()
     End Sub
 
-    ' Job 7: Save checks the header, adds the pending entry row, stores header and lines, and clears for the next number.
+    ' Save checks the header, adds the pending entry row, stores header and lines, and clears for the next number.
     <Fact>
     Public Sub SaveStoresTheDocumentAndClearsForTheNextNumber()
         Dim docNo As Integer = NextDocNo()
@@ -35,7 +35,7 @@ Public Class SaveTests
         Assert.Equal(docNo + 1, NextDocNo())
     End Sub
 
-    ' Job 7: a blank vendor or no items stop Save with their warnings, and nothing is stored.
+    ' A blank vendor or no items stop Save with their warnings, and nothing is stored.
     <Fact>
     Public Sub SaveWithoutVendorOrItemsWarns()
         Dim docNo As Integer = NextDocNo()
@@ -47,7 +47,7 @@ Public Class SaveTests
         Assert.Equal(docNo, NextDocNo())
     End Sub
 
-    ' Job 12: Clear empties the form for a new document.
+    ' Clear empties the form for a new document.
     <Fact>
     Public Sub ClearEmptiesTheForm()
         FillHeader("05/12/2026", "City")

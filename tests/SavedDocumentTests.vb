@@ -42,7 +42,7 @@ Public Class SavedDocumentTests
         Wait.Until(Function(d) d.FindElements(By.CssSelector(".MessageBox")).Count > 0)
     End Sub
 
-    ' Job 8: a saved document opened from the calling page: header and lines, locked header, Print, reasons.
+    ' A saved document opened from the calling page: header and lines, locked header, Print, reasons.
     <Fact>
     Public Sub OpenShowsTheSavedDocumentLocked()
         Dim docNo As Integer = SeedDocument("V003", "R", "IT04", 2, "IT03", 5)
@@ -61,7 +61,7 @@ Public Class SavedDocumentTests
         Assert.Equal(3, Driver.FindElements(By.CssSelector("#ddlRemarks option")).Count)
     End Sub
 
-    ' Job 9: lines changed on an opened document replace the saved ones under the same number; the entry time stays.
+    ' Lines changed on an opened document replace the saved ones under the same number; the entry time stays.
     <Fact>
     Public Sub UpdateReplacesTheSavedLines()
         Dim docNo As Integer = SeedDocument("V001", "I", "IT01", 1, "IT02", 2)
@@ -79,7 +79,7 @@ Public Class SavedDocumentTests
         Assert.Equal(6, saved.Rows(1)(1))
     End Sub
 
-    ' Job 10: cancel with a reason from the list; a second cancel is refused.
+    ' Cancel with a reason from the list; a second cancel is refused.
     <Fact>
     Public Sub CancelWithAReasonThenAgainIsRefused()
         Dim docNo As Integer = SeedDocument("V002", "I", "IT01", 1)
@@ -95,7 +95,7 @@ Public Class SavedDocumentTests
         Assert.Equal("Unable to Cancel Uniform Request", TakeMessage())
     End Sub
 
-    ' Job 10: where the HO's laundry parameter is N, the cancellation takes a free remark.
+    ' Where the HO's laundry parameter is N, the cancellation takes a free remark.
     <Fact>
     Public Sub CancelWithAFreeRemark()
         Dim docNo As Integer = SeedDocument("V002", "I", "IT01", 1)
@@ -106,7 +106,7 @@ Public Class SavedDocumentTests
         Assert.Equal("Vendor closed for the week", CStr(Site.Scalar("SELECT uirvc_cancel_reason FROM ll_uniform_irv_hdr WHERE uirvn_serial = @p0", docNo)))
     End Sub
 
-    ' Job 11: Print prints from the browser, without a postback.
+    ' Print prints from the browser, without a postback.
     <Fact>
     Public Sub PrintPrintsWithoutPostBack()
         OpenFromCallingPage(SeedDocument("V001", "I", "IT03", 1), "I")
@@ -117,7 +117,7 @@ Public Class SavedDocumentTests
         Assert.Null(Driver.ExecuteScript("return window.posted"))
     End Sub
 
-    ' Job 13: Close closes the calling page's dialog.
+    ' Close closes the calling page's dialog.
     <Fact>
     Public Sub CloseClosesTheCallingPagesDialog()
         OpenFromCallingPage(0, "I")

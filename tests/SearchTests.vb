@@ -24,7 +24,7 @@ Public Class SearchTests
         Return code
     End Function
 
-    ' Job 14: each filter finds its document among others; cancelled ones and misses show "No data exists"; a bad date is refused.
+    ' Each filter finds its document among others; cancelled ones and misses show "No data exists"; a bad date is refused.
     <Fact>
     Public Sub SearchFiltersSavedDocuments()
         Assert.True(Driver.FindElement(By.Id("txtDocNoSearch")).Displayed)
@@ -56,7 +56,7 @@ Public Class SearchTests
         Assert.Equal("Invalid Transaction Date", TakeMessage())
     End Sub
 
-    ' Job 14: more than ten documents page through the grid.
+    ' More than ten documents page through the grid.
     <Fact>
     Public Sub GridPagesByTen()
         Dim vendor As String = NewVendor()
@@ -67,7 +67,7 @@ Public Class SearchTests
         Assert.Equal({docs(10).ToString()}, GridDocNos())
     End Sub
 
-    ' Job 15: the grid's edit button opens the document in the form.
+    ' The grid's edit button opens the document in the form.
     <Fact>
     Public Sub EditOpensTheDocument()
         Dim docNo = SeedDocument("V002", "I", "IT04", 3)
@@ -79,7 +79,7 @@ Public Class SearchTests
         Assert.Empty(Driver.FindElements(By.Id("txtDocNoSearch")))
     End Sub
 
-    ' Job 16: Close leaves the search for a new document.
+    ' Close leaves the search for a new document.
     <Fact>
     Public Sub CloseReturnsToANewDocument()
         Click(Driver.FindElement(By.Id("btnClose")))

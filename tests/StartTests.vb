@@ -2,7 +2,7 @@
 Public Class StartTests
     Inherits BrowserTest
 
-    ' Job 17: without a signed-in user the page sends the user to sign in, then back to the page.
+    ' Without a signed-in user the page sends the user to sign in, then back to the page.
     <Fact>
     Public Sub WithoutSessionSendsToSignInFirst()
         Driver.Navigate().GoToUrl(Site.PageUrl)
@@ -14,7 +14,7 @@ Public Class StartTests
         Assert.Equal(Site.PageUrl, Driver.Url)
     End Sub
 
-    ' Job 1: a new document: empty item list with its entry row, Doc # kept back until saved.
+    ' A new document: empty item list with its entry row, Doc # kept back until saved.
     <Fact>
     Public Sub NewDocumentShowsEntryRowAndNoLines()
         OpenSignedIn()
