@@ -881,11 +881,11 @@ Namespace ASP
             ctrl.TemplateControl = Me
             ctrl.SetStaticString(0, vbCrLf & "                                        <tr  style=""color:Black"">" & vbCrLf & "                                            <td align=""center"" style=""width:2%!important"">" & vbCrLf & "                                                ")
             ctrl.SetStaticString(1, vbCrLf & "                                                ")
-            AddHandler ctrl.DataBinding, AddressOf __DataBind__control41
+            AddHandler ctrl.DataBinding, AddressOf __DataBinding__control41
             Return ctrl
         End Function
 
-        Public Sub __DataBind__control41(sender As Object, e As EventArgs)
+        Public Sub __DataBinding__control41(sender As Object, e As EventArgs)
             Dim target As DataBoundLiteralControl = CType(sender, DataBoundLiteralControl)
             ' For a repeater cell, BindingContainer is the RepeaterItem. Its DataItem is indexed
             ' by column name, so every name used in this template has to be a column of the bound
@@ -917,11 +917,11 @@ Namespace ASP
             ctrl.TemplateControl = Me
             ctrl.SetStaticString(0, vbCrLf & "                                            </td>" & vbCrLf & "                                            <td align=""left"" style=""width:20%"">" & vbCrLf & "                                                ")
             ctrl.SetStaticString(1, vbCrLf & "                                                ")
-            AddHandler ctrl.DataBinding, AddressOf __DataBind__control43
+            AddHandler ctrl.DataBinding, AddressOf __DataBinding__control43
             Return ctrl
         End Function
 
-        Public Sub __DataBind__control43(sender As Object, e As EventArgs)
+        Public Sub __DataBinding__control43(sender As Object, e As EventArgs)
             Dim target As DataBoundLiteralControl = CType(sender, DataBoundLiteralControl)
             Dim container As RepeaterItem = CType(target.BindingContainer, RepeaterItem)
             target.SetDataBoundString(0, Convert.ToString(container.DataItem("ItemName"), CultureInfo.CurrentCulture))
@@ -967,11 +967,11 @@ Namespace ASP
             ctrl.TemplateControl = Me
             ctrl.SetStaticString(0, vbCrLf & "                                            </td>" & vbCrLf & "                                            <td class=""IssueColumn"" style=""width:15%;text-align:center"" >" & vbCrLf & "                                                ")
             ctrl.SetStaticString(1, vbCrLf & "                                                ")
-            AddHandler ctrl.DataBinding, AddressOf __DataBind__control46
+            AddHandler ctrl.DataBinding, AddressOf __DataBinding__control46
             Return ctrl
         End Function
 
-        Public Sub __DataBind__control46(sender As Object, e As EventArgs)
+        Public Sub __DataBinding__control46(sender As Object, e As EventArgs)
             Dim target As DataBoundLiteralControl = CType(sender, DataBoundLiteralControl)
             Dim container As RepeaterItem = CType(target.BindingContainer, RepeaterItem)
             target.SetDataBoundString(0, Convert.ToString(container.DataItem("IssuedQty"), CultureInfo.CurrentCulture))
@@ -1000,11 +1000,11 @@ Namespace ASP
             ctrl.TemplateControl = Me
             ctrl.SetStaticString(0, vbCrLf & "                                            </td>" & vbCrLf & "                                            <td class=""ReturnColumn"" style=""width:15%;text-align:center"">" & vbCrLf & "                                                ")
             ctrl.SetStaticString(1, vbCrLf & "                                                ")
-            AddHandler ctrl.DataBinding, AddressOf __DataBind__control48
+            AddHandler ctrl.DataBinding, AddressOf __DataBinding__control48
             Return ctrl
         End Function
 
-        Public Sub __DataBind__control48(sender As Object, e As EventArgs)
+        Public Sub __DataBinding__control48(sender As Object, e As EventArgs)
             Dim target As DataBoundLiteralControl = CType(sender, DataBoundLiteralControl)
             Dim container As RepeaterItem = CType(target.BindingContainer, RepeaterItem)
             target.SetDataBoundString(0, Convert.ToString(container.DataItem("ReturnedQty"), CultureInfo.CurrentCulture))
@@ -1077,11 +1077,11 @@ Namespace ASP
             ctrl.TemplateControl = Me
             ctrl.SetStaticString(0, vbCrLf & "                                                <label for=""chkWashRate"" style=""color: black; font-weight: normal; " & vbCrLf & "                                                    vertical-align: Middle"">" & vbCrLf & "                                                    Wash</label><br />" & vbCrLf & "                                                <label style=""color: black; font-weight: bold; " & vbCrLf & "                                                    vertical-align: Middle"">" & vbCrLf & "                                                    ")
             ctrl.SetStaticString(1, "</label>" & vbCrLf & "                                                ")
-            AddHandler ctrl.DataBinding, AddressOf __DataBind__control52
+            AddHandler ctrl.DataBinding, AddressOf __DataBinding__control52
             Return ctrl
         End Function
 
-        Public Sub __DataBind__control52(sender As Object, e As EventArgs)
+        Public Sub __DataBinding__control52(sender As Object, e As EventArgs)
             Dim target As DataBoundLiteralControl = CType(sender, DataBoundLiteralControl)
             Dim container As RepeaterItem = CType(target.BindingContainer, RepeaterItem)
             ' Rates and amounts are turned into text with the current culture, so the decimal
@@ -1155,11 +1155,11 @@ Namespace ASP
             ctrl.TemplateControl = Me
             ctrl.SetStaticString(0, vbCrLf & "                                                <br />" & vbCrLf & "                                                <label style=""color: black; font-weight: bold; " & vbCrLf & "                                                    vertical-align: Middle"">" & vbCrLf & "                                                    ")
             ctrl.SetStaticString(1, "</label>" & vbCrLf & "                                                ")
-            AddHandler ctrl.DataBinding, AddressOf __DataBind__control56
+            AddHandler ctrl.DataBinding, AddressOf __DataBinding__control56
             Return ctrl
         End Function
 
-        Public Sub __DataBind__control56(sender As Object, e As EventArgs)
+        Public Sub __DataBinding__control56(sender As Object, e As EventArgs)
             Dim target As DataBoundLiteralControl = CType(sender, DataBoundLiteralControl)
             Dim container As RepeaterItem = CType(target.BindingContainer, RepeaterItem)
             target.SetDataBoundString(0, Convert.ToString(container.DataItem("IroningRate"), CultureInfo.CurrentCulture))
@@ -1188,11 +1188,11 @@ Namespace ASP
             ctrl.TemplateControl = Me
             ctrl.SetStaticString(0, vbCrLf & "                                            </td>" & vbCrLf & "                                            <td style=""text-align: right;width:10%"">" & vbCrLf & "                                                ")
             ctrl.SetStaticString(1, vbCrLf & "                                                ")
-            AddHandler ctrl.DataBinding, AddressOf __DataBind__control58
+            AddHandler ctrl.DataBinding, AddressOf __DataBinding__control58
             Return ctrl
         End Function
 
-        Public Sub __DataBind__control58(sender As Object, e As EventArgs)
+        Public Sub __DataBinding__control58(sender As Object, e As EventArgs)
             Dim target As DataBoundLiteralControl = CType(sender, DataBoundLiteralControl)
             Dim container As RepeaterItem = CType(target.BindingContainer, RepeaterItem)
             target.SetDataBoundString(0, Convert.ToString(container.DataItem("WashAmount"), CultureInfo.CurrentCulture))
@@ -1221,11 +1221,11 @@ Namespace ASP
             ctrl.TemplateControl = Me
             ctrl.SetStaticString(0, vbCrLf & "                                            </td>" & vbCrLf & "                                            <td style=""text-align: right;width:10%"" >" & vbCrLf & "                                                ")
             ctrl.SetStaticString(1, vbCrLf & "                                                ")
-            AddHandler ctrl.DataBinding, AddressOf __DataBind__control60
+            AddHandler ctrl.DataBinding, AddressOf __DataBinding__control60
             Return ctrl
         End Function
 
-        Public Sub __DataBind__control60(sender As Object, e As EventArgs)
+        Public Sub __DataBinding__control60(sender As Object, e As EventArgs)
             Dim target As DataBoundLiteralControl = CType(sender, DataBoundLiteralControl)
             Dim container As RepeaterItem = CType(target.BindingContainer, RepeaterItem)
             target.SetDataBoundString(0, Convert.ToString(container.DataItem("IRONAMOUNT"), CultureInfo.CurrentCulture))
@@ -1254,11 +1254,11 @@ Namespace ASP
             ctrl.TemplateControl = Me
             ctrl.SetStaticString(0, vbCrLf & "                                            </td>" & vbCrLf & "                                            <td style="" text-align: right;width:10%"" >" & vbCrLf & "                                                ")
             ctrl.SetStaticString(1, vbCrLf & "                                                ")
-            AddHandler ctrl.DataBinding, AddressOf __DataBind__control62
+            AddHandler ctrl.DataBinding, AddressOf __DataBinding__control62
             Return ctrl
         End Function
 
-        Public Sub __DataBind__control62(sender As Object, e As EventArgs)
+        Public Sub __DataBinding__control62(sender As Object, e As EventArgs)
             Dim target As DataBoundLiteralControl = CType(sender, DataBoundLiteralControl)
             Dim container As RepeaterItem = CType(target.BindingContainer, RepeaterItem)
             target.SetDataBoundString(0, Convert.ToString(container.DataItem("TOTALMOUNT"), CultureInfo.CurrentCulture))
@@ -2088,8 +2088,8 @@ Namespace ASP
             Dim attrs As IAttributeAccessor = ctrl
             attrs.SetAttribute("type", "button")
             attrs.SetAttribute("style", "margin-top :1px; float:right")
-            ' A type=button input with no server handler, so clicking it does not post back by
-            ' itself.
+            ' A type=button input; the code-behind handles its ServerClick, so a click posts back
+            ' through script to CancelConfirm_ServerClick.
             ctrl.Value = "Save"
             attrs.SetAttribute("class", "NewButton")
             ctrl.ID = "CancelConfirm"
