@@ -313,11 +313,11 @@ Public Class Laundry_UniformIssueReceiptVendor
                                 dr.Item("IssuedQty") = Val(CType(.Items(j).FindControl("hidIssuedQty"), HtmlInputHidden).Value)
                                 dr.Item("IroningRate") = Val(CType(.Items(j).FindControl("hidIroningRate"), HtmlInputHidden).Value)
                                 dr.Item("ReturnedQty") = Val(CType(.Items(j).FindControl("hidReturnedQty"), HtmlInputHidden).Value)
-                                Ironcheck = DirectCast(rptItemSelection.Items(j).FindControl("hidForWashCheck"), HtmlInputHidden).Value
-                                dr.Item("ForWash") = IIf(Ironcheck = "true", "Y", "N")
+                                Washcheck = DirectCast(rptItemSelection.Items(j).FindControl("hidForWashCheck"), HtmlInputHidden).Value
+                                dr.Item("ForWash") = IIf(Washcheck = "true", "Y", "N")
                                 dr.Item("WashRate") = Val(CType(.Items(j).FindControl("hidWashRate"), HtmlInputHidden).Value)
-                                SeriSlno = DirectCast(rptItemSelection.Items(j).FindControl("hidIronRateCheck"), HtmlInputHidden).Value
-                                dr.Item("ForIron") = IIf(SeriSlno = "true", "Y", "N")
+                                Ironcheck = DirectCast(rptItemSelection.Items(j).FindControl("hidIronRateCheck"), HtmlInputHidden).Value
+                                dr.Item("ForIron") = IIf(Ironcheck = "true", "Y", "N")
                                 dr.Item("IroningRate") = Val(CType(.Items(j).FindControl("hidIroningRate"), HtmlInputHidden).Value)
                                 dr.Item("WashAmount") = FormatNumber(Val(CType(.Items(j).FindControl("hidWashAmount"), HtmlInputHidden).Value), 2, TriState.UseDefault, TriState.False)
                                 dr.Item("IronAmount") = FormatNumber(Val(CType(.Items(j).FindControl("hidIronAmount"), HtmlInputHidden).Value), 2, TriState.UseDefault, TriState.False)
@@ -429,7 +429,7 @@ Public Class Laundry_UniformIssueReceiptVendor
             Dim objgen As New GenFunction()
             Dim dt As New DataTable
             Dim refDate As DateTime
-            Dim stNumber As Boolean = False
+            Dim isSaved As Boolean = False
             If Not txtDate.Value = "" AndAlso Not objgen.ConvertToDate(txtDate.Value, refDate, "dd/MM/yyyy") Then Throw New Exception("Invalid Transaction Date")
 
             objDtoIssue.SerialNo = Val(txtDocNo.Value)
@@ -468,13 +468,13 @@ Public Class Laundry_UniformIssueReceiptVendor
 
             If rptItemSelection.Items.Count > 0 Then
                 RunScript("$('#cmdSave').attr('disabled', 'disabled');")
-                stNumber = obj.SaveLLuniformIssueReturnVendor(objDtoIssue)
+                isSaved = obj.SaveLLuniformIssueReturnVendor(objDtoIssue)
             Else
-                stNumber = False
+                isSaved = False
                 RunScript("ShowError('Warning','No Data to Save.');")
             End If
 
-            If stNumber = True Then
+            If isSaved = True Then
                 RunScript("ShowError('Info','Data saved successfully');")
                 clear()
             Else
@@ -496,13 +496,13 @@ Public Class Laundry_UniformIssueReceiptVendor
         End Try
     End Sub
     Sub fillGrid()
-        Dim dtGetAccession As DataTable
+        Dim dtSearchResult As DataTable
         Dim refDate As DateTime = Nothing
-        Dim refDateTo As DateTime = Nothing
+        Dim entryDate As DateTime = Nothing
         Try
             Dim obj As New LaundryBLL
             Dim objGenFun As New GenFunction
-            dtGetAccession = New DataTable
+            dtSearchResult = New DataTable
 
             Dim vendor As String = ""
             Dim remarks As String = ""
@@ -510,18 +510,18 @@ Public Class Laundry_UniformIssueReceiptVendor
             Dim issueDateTO As Date
 
             If Not txtDateSearch.Value = "" AndAlso Not objGenFun.ConvertToDate(txtDateSearch.Value, refDate, "dd/MM/yyyy") Then Throw New Exception("Invalid Transaction Date")
-            If Not txtEntryDate.Value = "" AndAlso Not objGenFun.ConvertToDate(txtEntryDate.Value, refDateTo, "dd/MM/yyyy") Then Throw New Exception("Invalid Transaction Date")
+            If Not txtEntryDate.Value = "" AndAlso Not objGenFun.ConvertToDate(txtEntryDate.Value, entryDate, "dd/MM/yyyy") Then Throw New Exception("Invalid Transaction Date")
 
             If txtVendorSearch.Value <> "" Then vendor = txtVendorSearch.Value
             issueDate = Nothing
             issueDateTO = Nothing
-            dtGetAccession = obj.GetSearchGridUnifromIRVendor(refDate, refDateTo, vendor, Val(txtDocNoSearch.Value()), Nothing, Nothing)
-            If IsNothing(dtGetAccession) Then
+            dtSearchResult = obj.GetSearchGridUnifromIRVendor(refDate, entryDate, vendor, Val(txtDocNoSearch.Value()), Nothing, Nothing)
+            If IsNothing(dtSearchResult) Then
                 grdList.DataSource = Nothing
                 grdList.DataBind()
                 RunScript("ShowError('Error','No data exists');")
             Else
-                grdList.DataSource = dtGetAccession
+                grdList.DataSource = dtSearchResult
                 grdList.DataBind()
             End If
 
