@@ -135,9 +135,8 @@ Public Class Laundry_UniformIssueReceiptVendor
 
     Sub initializeDatas()
         Try
-            Dim stnumber As Boolean
             Dim obj = New LaundryBLL
-            stnumber = FillRepeater()
+            FillRepeater()
             txtDocNo.Value = Val(obj.GetNextDocNoUnfrmIssueReturn(5))
             BTNforClear.Text = "NotDone"
             tdDoc.Visible = False
@@ -178,12 +177,9 @@ Public Class Laundry_UniformIssueReceiptVendor
         Try
             'table
             dt = New DataTable
-            Dim obj As LaundryBLL
             Dim i As Integer
             Dim j As Integer
-            Dim SeriSlno As String
             Dim intCount As Integer
-            Dim intSLno As Integer = 0
             Dim Washcheck As String
             Dim Ironcheck As String
             Dim exists As Boolean = False
@@ -246,7 +242,6 @@ Public Class Laundry_UniformIssueReceiptVendor
                             dr.Item("IronAmount") = FormatNumber(Val(CType(.Items(i).FindControl("hidIronAmount"), HtmlInputHidden).Value), 2, TriState.UseDefault, TriState.False)
                             dr.Item("Totalmount") = FormatNumber(Val(CType(.Items(i).FindControl("hidTotalAmount"), HtmlInputHidden).Value), 2, TriState.UseDefault, TriState.False)
 
-                            intSLno = CType(dr.Item("SLno"), Int32)
                             dt.Rows.Add(dr)
                         Next
 
@@ -279,7 +274,6 @@ Public Class Laundry_UniformIssueReceiptVendor
                         dr.Item("WashAmount") = FormatNumber(Val(CType(.FindControl("txtWashAmt"), System.Web.UI.HtmlControls.HtmlInputText).Value), 2, TriState.UseDefault, TriState.False)
                         dr.Item("IronAmount") = FormatNumber(Val(CType(.FindControl("txtIronAmt"), System.Web.UI.HtmlControls.HtmlInputText).Value), 2, TriState.UseDefault, TriState.False)
                         dr.Item("Totalmount") = FormatNumber(Val(CType(.FindControl("txtTotalAmt"), System.Web.UI.HtmlControls.HtmlInputText).Value), 2, TriState.UseDefault, TriState.False)
-                        intSLno = CType(dr.Item("SLno"), Int32)
                         If dt.Select("ItemCode='" & CType(.FindControl("txtITEMhideList"), HtmlInputHidden).Value & "'").Count = 0 Then
                             dt.Rows.Add(dr)
                         End If
@@ -303,7 +297,7 @@ Public Class Laundry_UniformIssueReceiptVendor
                     With rptItemSelection
                         dt.Clear()
                         For j = 0 To rptItemSelection.Items.Count - 1
-                            If CType(e.CommandArgument, Object) <> CType(.Items(j).FindControl("hidSLno"), HtmlInputHidden).Value Then
+                            If e.CommandArgument <> CType(.Items(j).FindControl("hidSLno"), HtmlInputHidden).Value Then
 
                                 dr = dt.NewRow()
                                 intCount = intCount + 1
@@ -334,12 +328,11 @@ Public Class Laundry_UniformIssueReceiptVendor
                     End With
                 Case "EditRow"
                     hdnMode.Value = "E"
-                    obj = New LaundryBLL
 
                     With rptItemSelection
                         dt.Clear()
                         For j = 0 To rptItemSelection.Items.Count - 1
-                            If CType(e.CommandArgument, Object) = CType(.Items(j).FindControl("hidSLno"), HtmlInputHidden).Value Then
+                            If e.CommandArgument = CType(.Items(j).FindControl("hidSLno"), HtmlInputHidden).Value Then
 
                                 With rptItemSelection.Controls(rptItemSelection.Controls.Count - 1).Controls(0)
                                     If dt.Select("ItemCode='" & CType(.FindControl("txtITEMhideList"), HtmlInputHidden).Value & "'").Count = 0 Then
@@ -427,7 +420,6 @@ Public Class Laundry_UniformIssueReceiptVendor
             Dim objDtoIssueLst = New List(Of LLuniformIssueReturnVendorDtoDTL)
             Dim obj = New LaundryBLL
             Dim objgen As New GenFunction()
-            Dim dt As New DataTable
             Dim refDate As DateTime
             Dim isSaved As Boolean = False
             If Not txtDate.Value = "" AndAlso Not objgen.ConvertToDate(txtDate.Value, refDate, "dd/MM/yyyy") Then Throw New Exception("Invalid Transaction Date")
@@ -502,19 +494,13 @@ Public Class Laundry_UniformIssueReceiptVendor
         Try
             Dim obj As New LaundryBLL
             Dim objGenFun As New GenFunction
-            dtSearchResult = New DataTable
 
             Dim vendor As String = ""
-            Dim remarks As String = ""
-            Dim issueDate As Date
-            Dim issueDateTO As Date
 
             If Not txtDateSearch.Value = "" AndAlso Not objGenFun.ConvertToDate(txtDateSearch.Value, refDate, "dd/MM/yyyy") Then Throw New Exception("Invalid Transaction Date")
             If Not txtEntryDate.Value = "" AndAlso Not objGenFun.ConvertToDate(txtEntryDate.Value, entryDate, "dd/MM/yyyy") Then Throw New Exception("Invalid Transaction Date")
 
             If txtVendorSearch.Value <> "" Then vendor = txtVendorSearch.Value
-            issueDate = Nothing
-            issueDateTO = Nothing
             dtSearchResult = obj.GetSearchGridUnifromIRVendor(refDate, entryDate, vendor, Val(txtDocNoSearch.Value()), Nothing, Nothing)
             If IsNothing(dtSearchResult) Then
                 grdList.DataSource = Nothing
@@ -596,7 +582,7 @@ Public Class Laundry_UniformIssueReceiptVendor
             If rptItemSelection.Items.Count > 0 Then
                 rptItemSelection.DataSource = Nothing
                 rptItemSelection.DataBind()
-                Dim stnumber = FillRepeater()
+                FillRepeater()
                 txtRemarks.Focus()
             Else
                 txtRemarks.Focus()
